@@ -1,0 +1,6 @@
+Imports System.Windows
+
+
+Partial Public Class SubForm1
+
+End Class
