@@ -100,6 +100,18 @@ Public Class FL_Common
         Return strFol
 
     End Function
+    '/////////////////////////////////////////////////////////////////////////////////////////
+
+    '/////////////////////////////////////////////////////////////////////////////////////////
+    'XMLファイル(/ykf)から項目を読み込む(ファイルがない場合は空のリスト)
+    Public Shared Function ReadXMLFormat(ByVal strFil As String) As List(Of XMLFormat)
+        If Not File.Exists(strFil) Then Return New List(Of XMLFormat)
+
+        Dim serializer As New XmlSerializer(GetType(List(Of XMLFormat)))
+        Using sr As New StreamReader(strFil)
+            Return CType(serializer.Deserialize(sr), List(Of XMLFormat))
+        End Using
+    End Function
 
 End Class
 End Namespace
