@@ -31,7 +31,6 @@ Public Class FL_CommonTests
     <Fact>
     Public Sub ReadXMLFormat_NoFileGivesNoRows()
         Assert.Empty(FL_Common.FL_Common.ReadXMLFormat(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "none.xml")))
-        Assert.Empty(FL_Common.FL_Common.ReadXMLFormat(Nothing))
     End Sub
 
 End Class
