@@ -15,7 +15,8 @@ Public Class Application
             Dim str As String
             For Each str In e.Args
                 ' Each argument is /key=value. Only the text before the first "=" is the key,
-                ' matched in any letter case, and unknown keys are skipped.
+                ' matched in any letter case; unknown keys and arguments without "=" are skipped.
+                If InStr(str, "=") = 0 Then Continue For
                 Select Case LCase(Left(str, InStr(str, "=") - 1))
                     Case "/ykf"
                         ' Values are lowercased, and everything after the first "=" is kept, so

@@ -51,10 +51,10 @@ Public Class FL_Common
 
         'ファイル選択ダイアログの表示
 
-        fDialog.ShowDialog() 'ファイルオープンダイアログ
+        If fDialog.ShowDialog() <> True Then Exit Function 'ファイルオープンダイアログ
 
-        ' The function returns Nothing unless the name left in the dialog points to a file that
-        ' exists.
+        ' The function returns Nothing unless the user chose OK and the name left in the dialog
+        ' points to a file that exists.
         If File.Exists(fDialog.FileName) Then
             opnDialog = fDialog.FileName
         Else
