@@ -86,7 +86,6 @@ Public Class FL_Common
     '/////////////////////////////////////////////////////////////////////////////////////////
     'ローカルフォルダ\roaming\に計算機マスターを作成する場所を返す
     Public Shared Function GetCalpacFolderPath(ByVal strCal As String, ByVal strVer As String) As String
-        Dim strFol As String = Nothing
         Dim strLocal As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData)
 
         ' If there is no per-user roaming folder, the function returns Nothing.
@@ -96,8 +95,7 @@ Public Class FL_Common
         ' "v2" give "<ApplicationData>\CalPac\pc01\v2".
         strLocal = strLocal & "\CalPac\" & strCal & "\" & strVer
 
-        strFol = strLocal
-        Return strFol
+        Return strLocal
 
     End Function
     '/////////////////////////////////////////////////////////////////////////////////////////
